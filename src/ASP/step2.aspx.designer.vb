@@ -6,10 +6,9 @@ Namespace ASP
 
     Public Class upgrades_reencrypt7580_step2_aspx
         Inherits Global.upgrades_reencrypt7580_step2
+        Implements Global.System.Web.SessionState.IRequiresSessionState
 
         Private Shared __initialized As Boolean
-
-        Private Shared __stringResource As Object
 
         Private Shared __fileDependencies As Object
 
@@ -18,7 +17,6 @@ Namespace ASP
             MyBase.New()
             Me.AppRelativeVirtualPath = "~/upgrades/reencrypt7580/step2.aspx"
             If Not __initialized Then
-                __stringResource = Me.ReadStringResource()
                 Dim dependencies As String() = New String(1) {}
                 dependencies(0) = "~/upgrades/reencrypt7580/step2.aspx"
                 dependencies(1) = "~/upgrades/reencrypt7580/step2.aspx.vb"
@@ -75,15 +73,15 @@ Namespace ASP
         End Function
 
         Private Sub __RenderRadCodeBlock1(ByVal __w As Global.System.Web.UI.HtmlTextWriter, ByVal parameterContainer As Global.System.Web.UI.Control)
-            Me.WriteUTF8ResourceString(__w, 0, 764, True)
+            __w.Write(vbCrLf & vbCrLf & "        <script type=""text/javascript"">" & vbCrLf & vbCrLf & "            var currentBuildNo = $('#")
             __w.Write(UpgradeBuildNo.ClientID)
-            Me.WriteUTF8ResourceString(__w, 764, 262, True)
+            __w.Write("').val();" & vbCrLf & vbCrLf & "            function OnClientResponseEnd(request, eventArgs) {" & vbCrLf & "                var message = $('#")
             __w.Write(UpgradeProgress.ClientID)
-            Me.WriteUTF8ResourceString(__w, 1026, 525, True)
+            __w.Write("');" & vbCrLf & "                message.scrollTop(message.prop(""scrollHeight""));" & vbCrLf & "            }" & vbCrLf & vbCrLf & "            $(document).ready(function () {" & vbCrLf & "                var progress = $('#")
             __w.Write(UpgradeProgress.ClientID)
-            Me.WriteUTF8ResourceString(__w, 1551, 580, True)
+            __w.Write("');" & vbCrLf & "                if ($('#")
             __w.Write(UpgradeValid.ClientID)
-            Me.WriteUTF8ResourceString(__w, 2131, 429, True)
+            __w.Write("').val() == ""OK"") {" & vbCrLf & vbCrLf & "                    clearInterval(idleTimer);" & vbCrLf & vbCrLf & "                    progress.val(""Step 2 - Upgrading the Database/Project from build "" + $('#OldBuildNo').val() + "" to build "" + $('#UpgradeBuildNo').val() + ""\n"" +" & vbCrLf & "                                                                   ""****************************************************************\n\n "");" & vbCrLf & vbCrLf & "                    $('#StatusLabel').html(""Restart the AppPool for Passwordstate if you get any errors when trying to login. Status: The current build number in the web.config file is: "" + currentBuildNo);" & vbCrLf & "                    $('#loadingImage1').hide();" & vbCrLf & "                }" & vbCrLf & "            })" & vbCrLf & vbCrLf & "        </script>" & vbCrLf & "    ")
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>
@@ -101,7 +99,7 @@ Namespace ASP
             parser.AddParsedSubObject(title)
             Dim headLiteral As Global.System.Web.UI.WebControls.Literal = Me.__BuildControllitHead()
             parser.AddParsedSubObject(headLiteral)
-            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(2560, 554, True))
+            parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(vbCrLf & vbCrLf & "    "))
             Dim codeBlock As Global.Telerik.Web.UI.RadCodeBlock = Me.__BuildControlRadCodeBlock1()
             parser.AddParsedSubObject(codeBlock)
             Return __ctrl
@@ -288,7 +286,7 @@ Namespace ASP
             __ctrl.Visible = False
             CType(__ctrl, Global.System.Web.UI.IAttributeAccessor).SetAttribute("style", "color: red;")
             Dim parser As Global.System.Web.UI.IParserAccessor = CType(__ctrl, Global.System.Web.UI.IParserAccessor)
-            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(3114, 619, True))
+            parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(vbCrLf & "                        It appears that the new release requires a Passwordstate database upgrade ...<br /><br />" & vbCrLf & "                        This will mean Passwordstate will be offline for a few minutes while this upgrade is being performed, and users will not be able to access their passwords until the practice is complete.  Applications that make use of the Passwordstate API will also stop working.<br /><br />" & vbCrLf & "                        This upgrade <b>WILL NOT</b> automatically backup your Passwordstate database, so it is highly recommended that <a target=""_blank"" href=""backup_database.aspx"">you do this first</a> before performing this upgrade, so you can restore your passwords if needed.<br /><br />" & vbCrLf & "                    "))
             Return __ctrl
         End Function
 
@@ -332,7 +330,6 @@ Namespace ASP
             __ctrl.Height = New Global.System.Web.UI.WebControls.Unit(290.0R, Global.System.Web.UI.WebControls.UnitType.Pixel)
             __ctrl.TextMode = Global.System.Web.UI.WebControls.TextBoxMode.MultiLine
             __ctrl.Rows = 14
-            __ctrl.ValidateRequestMode = Global.System.Web.UI.ValidateRequestMode.Disabled
             CType(__ctrl, Global.System.Web.UI.IAttributeAccessor).SetAttribute("style", "line-height: 20px;")
             Return __ctrl
         End Function
@@ -347,7 +344,7 @@ Namespace ASP
             __ctrl.BackColor = Global.System.Drawing.Color.White
             CType(__ctrl, Global.System.Web.UI.IAttributeAccessor).SetAttribute("style", "z-index: 100;")
             Dim parser As Global.System.Web.UI.IParserAccessor = CType(__ctrl, Global.System.Web.UI.IParserAccessor)
-            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(3733, 345, True))
+            parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(vbCrLf & "                                <div>" & vbCrLf & "                                    "))
             Dim progressBox As Global.System.Web.UI.WebControls.TextBox = Me.__BuildControlUpgradeProgress()
             parser.AddParsedSubObject(progressBox)
             parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(vbCrLf & "                            </div>" & vbCrLf & "                            "))
@@ -496,13 +493,13 @@ Namespace ASP
             parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(vbCrLf & "    "))
             Dim ajaxManager As Global.Telerik.Web.UI.RadAjaxManager = Me.__BuildControlRadAjaxManager1()
             parser.AddParsedSubObject(ajaxManager)
-            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(4078, 439, True))
+            parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(vbCrLf & vbCrLf & "    <div style=""text-align:center;"">" & vbCrLf & "        <div style=""text-align:left; margin-left:auto; margin-right:auto; width:850px; margin-top:30px;"">" & vbCrLf & vbCrLf & "            "))
             Dim logo As Global.System.Web.UI.HtmlControls.HtmlImage = Me.__BuildControlPasswordstateLogo()
             parser.AddParsedSubObject(logo)
-            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(4517, 599, True))
+            parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(vbCrLf & vbCrLf & "            <div>" & vbCrLf & "                <h2 style=""width: 700px; padding-top: 5px;"">" & vbCrLf & vbTab & vbTab & "            "))
             Dim upgradeImage As Global.System.Web.UI.WebControls.Image = Me.__BuildControlImage2()
             parser.AddParsedSubObject(upgradeImage)
-            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(5116, 348, True))
+            parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(vbCrLf & vbTab & vbTab & "            &nbsp;&nbsp; Upgrade Passwordstate - Step 2" & vbCrLf & vbTab & "            </h2>" & vbCrLf & "            </div>" & vbCrLf & "            <div style=""padding-left:50px; padding-top: 10px;"">" & vbCrLf & vbCrLf & "                    "))
             Dim currentBuild As Global.System.Web.UI.WebControls.Label = Me.__BuildControlCurrentBuildLabel()
             parser.AddParsedSubObject(currentBuild)
             parser.AddParsedSubObject(New Global.System.Web.UI.LiteralControl(vbCrLf & "                        &nbsp;&nbsp;&nbsp;" & vbCrLf & "                        New Build:&nbsp;"))
@@ -550,7 +547,6 @@ Namespace ASP
         <System.Diagnostics.DebuggerNonUserCode()>
         Protected Overrides Sub FrameworkInitialize()
             MyBase.FrameworkInitialize()
-            Me.SetStringResourcePointer(__stringResource, 0)
             Me.__BuildControlTree(Me)
             Me.AddWrappedFileDependencies(__fileDependencies)
             Me.Request.ValidateInput()
