@@ -126,18 +126,16 @@ Public Class upgrades_reencrypt7580_step2
 
     Sub CheckIfSQL2005()
 
-        Dim cmd As OleDbCommand
-        Dim conn As OleDbConnection
-        Dim dtrReader As OleDbDataReader
+        Dim cmd As SqlCommand
+        Dim conn As SqlConnection
+        Dim dtrReader As SqlDataReader
         Dim strSQLQuery, strProviderString As String
         Dim olddbTableID, olddbTableCount As Integer
         Dim SQL2005Installed As Boolean = False
 
-        ' OleDb needs a provider clause, so SQLNCLI11 is put in front of the shared connection
-        ' string. The SQL Server Native Client 11 OLE DB provider must therefore be present on the
-        ' web server.
-        strProviderString = "Provider=SQLNCLI11;" & ConfigurationManager.ConnectionStrings("PasswordstateConnectionString").ConnectionString
-        conn = New OleDbConnection(strProviderString)
+        ' SqlClient takes the shared connection string as it is, with no provider clause.
+        strProviderString = ConfigurationManager.ConnectionStrings("PasswordstateConnectionString").ConnectionString
+        conn = New SqlConnection(strProviderString)
         conn.Open()
 
         olddbTableID = 0
@@ -145,7 +143,7 @@ Public Class upgrades_reencrypt7580_step2
 
         strSQLQuery = "SELECT @@VERSION AS Version"
 
-        cmd = New OleDbCommand(strSQLQuery, conn)
+        cmd = New SqlCommand(strSQLQuery, conn)
         dtrReader = cmd.ExecuteReader()
 
         If dtrReader.HasRows Then
@@ -188,13 +186,13 @@ Public Class upgrades_reencrypt7580_step2
         Try
 
             Dim txtProviderString As String
-            Dim OleDbCmd As OleDbCommand
+            Dim OleDbCmd As SqlCommand
             Dim txtSqlQuery As String
-            Dim OleDbConn As OleDbConnection
-            Dim OleDbReader As OleDbDataReader
+            Dim OleDbConn As SqlConnection
+            Dim OleDbReader As SqlDataReader
 
-            txtProviderString = "Provider=SQLNCLI11;" & ConfigurationManager.ConnectionStrings("PasswordstateConnectionString").ConnectionString
-            OleDbConn = New OleDbConnection(txtProviderString)
+            txtProviderString = ConfigurationManager.ConnectionStrings("PasswordstateConnectionString").ConnectionString
+            OleDbConn = New SqlConnection(txtProviderString)
             OleDbConn.Open()
 
             Dim sqlConSB As New SqlConnectionStringBuilder
@@ -209,7 +207,7 @@ Public Class upgrades_reencrypt7580_step2
             txtSqlQuery += "ELSE "
             txtSqlQuery += "SELECT 0 AS ReplicationExists"
 
-            OleDbCmd = New OleDbCommand(txtSqlQuery, OleDbConn)
+            OleDbCmd = New SqlCommand(txtSqlQuery, OleDbConn)
             OleDbReader = OleDbCmd.ExecuteReader()
 
             If OleDbReader.HasRows Then
