@@ -6,8 +6,6 @@ Imports Xunit
 Public Class OpeningTests
 
     Private ReadOnly server As PageServer
-    Private Shared ReadOnly Licensed As String() = {"Client Access Licenses", "20", Nothing}
-    Private Shared ReadOnly Supported As String() = {"Annual Support", "20", "2099-12-31"}
 
     Public Sub New(ByVal server As PageServer)
         Me.server = server
@@ -15,7 +13,7 @@ Public Class OpeningTests
 
     <Fact>
     Public Sub OpensThePagePastTheChecks()
-        server.SetRows("7500", Licensed, Supported)
+        server.SetRows("7500", PageServer.Licensed, PageServer.Supported)
 
         Dim response = PageServer.NewSession().GetAsync(PageServer.PageUrl).Result
         Dim html As String = response.Content.ReadAsStringAsync().Result
@@ -37,8 +35,8 @@ Public Class OpeningTests
     Public Sub LicenceCheckRedirects(ByVal rows As String, ByVal expected As String)
         Select Case rows
             Case "no licences" : server.SetRows("7500")
-            Case "no support" : server.SetRows("7500", Licensed)
-            Case "expired support" : server.SetRows("7500", Licensed, {"Annual Support", "20", "2000-01-01"})
+            Case "no support" : server.SetRows("7500", PageServer.Licensed)
+            Case "expired support" : server.SetRows("7500", PageServer.Licensed, {"Annual Support", "20", "2000-01-01"})
             Case "five licences" : server.SetRows("7500", {"Client Access Licenses", "5", Nothing})
         End Select
 
@@ -49,7 +47,7 @@ Public Class OpeningTests
 
     <Fact>
     Public Sub SqlServer2005IsSentToItsErrorPage()
-        server.SetRows("7500", Licensed, Supported)
+        server.SetRows("7500", PageServer.Licensed, PageServer.Supported)
         server.Database.VersionText = "Microsoft SQL Server 2005 - 9.00.5000.00 (X64)"
 
         Dim response = PageServer.NewSession().GetAsync(PageServer.PageUrl).Result
@@ -59,7 +57,7 @@ Public Class OpeningTests
 
     <Fact>
     Public Sub BuildBelow7393IsWarnedAboutPowerShell()
-        server.SetRows("7392", Licensed, Supported)
+        server.SetRows("7392", PageServer.Licensed, PageServer.Supported)
 
         Dim html As String = PageServer.NewSession().GetStringAsync(PageServer.PageUrl).Result
 
@@ -70,7 +68,7 @@ Public Class OpeningTests
     <InlineData("7500", True)>
     <InlineData("7580", False)>
     Public Sub ReplicationShowsTheNoticeOnlyForALaterSchemaBuild(ByVal buildNo As String, ByVal shown As Boolean)
-        server.SetRows(buildNo, Licensed, Supported)
+        server.SetRows(buildNo, PageServer.Licensed, PageServer.Supported)
         server.Database.Execute("CREATE TABLE [syspublications] ([name] NVARCHAR(100))")
 
         Dim html As String = PageServer.NewSession().GetStringAsync(PageServer.PageUrl).Result

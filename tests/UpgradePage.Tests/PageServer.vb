@@ -14,6 +14,8 @@ Public Class PageServer
     Implements IDisposable
 
     Public Const PageUrl As String = "http://127.0.0.1:8080/upgrades/reencrypt7580/step2.aspx"
+    Public Shared ReadOnly Licensed As String() = {"Client Access Licenses", "20", Nothing}
+    Public Shared ReadOnly Supported As String() = {"Annual Support", "20", "2099-12-31"}
     Public ReadOnly Root As String
     Public ReadOnly Database As New TdsServer(14330)
     Private ReadOnly site As Process

@@ -7,8 +7,6 @@ Imports Xunit
 Public Class UpgradeRunTests
 
     Private ReadOnly server As PageServer
-    Private Shared ReadOnly Licensed As String() = {"Client Access Licenses", "20", Nothing}
-    Private Shared ReadOnly Supported As String() = {"Annual Support", "20", "2099-12-31"}
 
     Public Sub New(ByVal server As PageServer)
         Me.server = server
@@ -21,7 +19,7 @@ Public Class UpgradeRunTests
 
     <Fact>
     Public Sub RunsFrom7500Through7580ToUpgradeComplete()
-        server.SetRows("7500", Licensed, Supported)
+        server.SetRows("7500", PageServer.Licensed, PageServer.Supported)
         Dim oldFile As String = Path.Combine(server.Root, "src", "App_Themes", "stylesheet.css")
         Directory.CreateDirectory(Path.GetDirectoryName(oldFile))
         File.WriteAllText(oldFile, "obsolete")
@@ -49,7 +47,7 @@ Public Class UpgradeRunTests
     <InlineData("5105", "5110", "5000")>
     <InlineData("6200", "6215", "6215")>
     Public Sub PressRunsTheStepThatTheCaseBoundsChoose(ByVal fromBuild As String, ByVal toBuild As String, ByVal mobileBuild As String)
-        server.SetRows(fromBuild, Licensed, Supported)
+        server.SetRows(fromBuild, PageServer.Licensed, PageServer.Supported)
         Dim session As HttpClient = PageServer.NewSession()
         Dim html As String = session.GetStringAsync(PageServer.PageUrl).Result
 
@@ -61,7 +59,7 @@ Public Class UpgradeRunTests
 
     <Fact>
     Public Sub PressWithNoBuildInTheSessionGoesHome()
-        server.SetRows("7500", Licensed, Supported)
+        server.SetRows("7500", PageServer.Licensed, PageServer.Supported)
         Dim html As String = PageServer.NewSession().GetStringAsync(PageServer.PageUrl).Result
         server.Database.Execute("DELETE FROM [SystemSettings]")
 
