@@ -32,11 +32,12 @@ Public Class PageServer
         Using client As New HttpClient()
             For attempt As Integer = 1 To 240
                 Try
-                    client.GetAsync("http://127.0.0.1:8080/").Result.Dispose()
-                    Exit For
+                    Using response As HttpResponseMessage = client.GetAsync("http://127.0.0.1:8080/").Result
+                        If response.StatusCode <> HttpStatusCode.BadGateway Then Exit For
+                    End Using
                 Catch ex As AggregateException
-                    Threading.Thread.Sleep(500)
                 End Try
+                Threading.Thread.Sleep(500)
             Next
         End Using
     End Sub
