@@ -98,7 +98,7 @@
                             ID="RadTabStrip1" 
                             runat="server" 
                             Orientation="HorizontalTop" 
-                            SelectedIndex="1"
+                            SelectedIndex="0"
                             MultiPageID="RadMultiPage1" 
                             ApplyStyleSheetSkin="true" 
                             Skin="Metro" 
