@@ -101,7 +101,7 @@ Public Class upgrades_reencrypt7580_step2
             End If
 
             ' Stops them from running the upgrader more than once if an automatic post back because of a web session timeout
-            If UpgradeBuildNo.Text = "" Then
+            If HttpContext.Current.Session("BuildNo") = "" Then
                 Response.Redirect("/")
             End If
 
