@@ -1,5 +1,4 @@
 Imports System.Data.SqlClient
-Imports System.Data.OleDb
 Imports System.Web
 Imports System.Web.UI
 Imports System.Web.UI.WebControls
@@ -129,13 +128,13 @@ Public Class upgrades_reencrypt7580_step2
         Dim cmd As SqlCommand
         Dim conn As SqlConnection
         Dim dtrReader As SqlDataReader
-        Dim strSQLQuery, strProviderString As String
+        Dim strSQLQuery, strConnectionString As String
         Dim olddbTableID, olddbTableCount As Integer
         Dim SQL2005Installed As Boolean = False
 
         ' SqlClient takes the shared connection string as it is, with no provider clause.
-        strProviderString = ConfigurationManager.ConnectionStrings("PasswordstateConnectionString").ConnectionString
-        conn = New SqlConnection(strProviderString)
+        strConnectionString = ConfigurationManager.ConnectionStrings("PasswordstateConnectionString").ConnectionString
+        conn = New SqlConnection(strConnectionString)
         conn.Open()
 
         olddbTableID = 0
@@ -185,15 +184,15 @@ Public Class upgrades_reencrypt7580_step2
 
         Try
 
-            Dim txtProviderString As String
-            Dim OleDbCmd As SqlCommand
+            Dim txtConnectionString As String
+            Dim SqlCmd As SqlCommand
             Dim txtSqlQuery As String
-            Dim OleDbConn As SqlConnection
-            Dim OleDbReader As SqlDataReader
+            Dim SqlConn As SqlConnection
+            Dim SqlReader As SqlDataReader
 
-            txtProviderString = ConfigurationManager.ConnectionStrings("PasswordstateConnectionString").ConnectionString
-            OleDbConn = New SqlConnection(txtProviderString)
-            OleDbConn.Open()
+            txtConnectionString = ConfigurationManager.ConnectionStrings("PasswordstateConnectionString").ConnectionString
+            SqlConn = New SqlConnection(txtConnectionString)
+            SqlConn.Open()
 
             Dim sqlConSB As New SqlConnectionStringBuilder
             sqlConSB.ConnectionString = ConfigurationManager.ConnectionStrings("PasswordstateConnectionString").ConnectionString
@@ -207,22 +206,22 @@ Public Class upgrades_reencrypt7580_step2
             txtSqlQuery += "ELSE "
             txtSqlQuery += "SELECT 0 AS ReplicationExists"
 
-            OleDbCmd = New SqlCommand(txtSqlQuery, OleDbConn)
-            OleDbReader = OleDbCmd.ExecuteReader()
+            SqlCmd = New SqlCommand(txtSqlQuery, SqlConn)
+            SqlReader = SqlCmd.ExecuteReader()
 
-            If OleDbReader.HasRows Then
+            If SqlReader.HasRows Then
 
-                While OleDbReader.Read()
+                While SqlReader.Read()
 
                     ' The query yields one row holding 1 or 0, which converts to True or False.
-                    ReplicationExists = OleDbReader.Item("ReplicationExists")
+                    ReplicationExists = SqlReader.Item("ReplicationExists")
 
                 End While
 
             End If
-            OleDbReader.Dispose()
-            OleDbCmd.Dispose()
-            OleDbConn.Dispose()
+            SqlReader.Dispose()
+            SqlCmd.Dispose()
+            SqlConn.Dispose()
 
             If ReplicationExists Then
 
