@@ -228,8 +228,7 @@ Public Class upgrades_reencrypt7580_step2
                 Dim SchemaUpgradeNeededExist As Boolean = False
 
                 ' First of all, check to see if there are any new tables/columns/etc. that requires a database schema update
-                Dim SchemaUpgrades As DataTable = New DataTable
-                SchemaUpgrades = QuerySchemaBuildChanges()
+                Dim SchemaUpgrades As DataTable = QuerySchemaBuildChanges()
 
                 ' Any one matching row sets the flag. For example, at build 7300 the rows 7301,
                 ' 7393, 7422, 7434, 7476, 7507, 7551 and 7580 match, and at 7580 none do. The
@@ -253,9 +252,9 @@ Public Class upgrades_reencrypt7580_step2
             Else
                 ' Failures are kept in the session and the debug log but not rethrown. Page_Load
                 ' therefore carries on with the notification hidden.
-                HttpContext.Current.Session("ErrorCode") = ex.Message.ToString
-                HttpContext.Current.Session("stacktrace") = ex.StackTrace.ToString
-                Common.AddDebugInfoData("General Error", "Error Code = " & ex.Message.ToString & ", StackTrace = " & ex.StackTrace.ToString, "Error")
+                HttpContext.Current.Session("ErrorCode") = ex.Message
+                HttpContext.Current.Session("stacktrace") = ex.StackTrace
+                Common.AddDebugInfoData("General Error", "Error Code = " & ex.Message & ", StackTrace = " & ex.StackTrace, "Error")
             End If
 
         End Try
@@ -1092,7 +1091,7 @@ Public Class upgrades_reencrypt7580_step2
         ' This uses the same type and key as the UpgradeComplete registration. ScriptManager keeps
         ' only the first script for a given type and key, so after the Case Else branch this call
         ' adds nothing and NextUpgradeStep is not sent. On every other press it is sent.
-        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "myJavascript", strScript.ToString, True)
+        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "myJavascript", strScript, True)
 
     End Sub
 
