@@ -129,16 +129,12 @@ Public Class upgrades_reencrypt7580_step2
         Dim conn As SqlConnection
         Dim dtrReader As SqlDataReader
         Dim strSQLQuery, strConnectionString As String
-        Dim olddbTableID, olddbTableCount As Integer
         Dim SQL2005Installed As Boolean = False
 
         ' SqlClient takes the shared connection string as it is, with no provider clause.
         strConnectionString = ConfigurationManager.ConnectionStrings("PasswordstateConnectionString").ConnectionString
         conn = New SqlConnection(strConnectionString)
         conn.Open()
-
-        olddbTableID = 0
-        olddbTableCount = 0
 
         strSQLQuery = "SELECT @@VERSION AS Version"
 
